@@ -60,7 +60,6 @@ Public Class Form1
 
         CloseTODO()
         m_USB.Stop()
-        Application.Exit()
     End Sub
 
     Public Sub New()
@@ -330,12 +329,12 @@ Public Class Form1
         newDrive = Drive & "USBdrive"
         ThisDrive = Application.UserAppDataPath
         Dim warninig As String
-        warninig = ThisDrive.Substring(0, 3) 'Gets the first three letter from the ThisDrive
+        warninig = Path.GetPathRoot(ThisDrive) 'Gets the drive root of ThisDrive
         If File.Exists(newDrive) And Drive.ToLower <> "c:\" Then
             Return newDrive
-        ElseIf warninig.ToLower = newDrive.Substring(0, 3).ToLower Then
-            If File.Exists(ThisDrive & "\USBdrive") Then
-                Return ThisDrive & "\USBdrive"
+        ElseIf warninig.ToLower = Path.GetPathRoot(newDrive).ToLower Then
+            If File.Exists(Path.Combine(ThisDrive, "USBdrive")) Then
+                Return Path.Combine(ThisDrive, "USBdrive")
             End If
             Return "None"
         End If
@@ -377,10 +376,9 @@ Public Class Form1
                         ' A drive with no list file gets no node at all.
                         If d = "None" Then Exit Sub
 
-                        ' The node shows the first three characters of the list file path, the
-                        ' drive root. The Tag holds the DriveInfo name, which other handlers join
+                        ' The node shows the root of the list file path, the drive root. The Tag holds the DriveInfo name, which other handlers join
                         ' with list lines to build full paths.
-                        i = New TreeNode(d.Substring(0, 3))
+                        i = New TreeNode(Path.GetPathRoot(d))
                         If IsNetwork Then
                             i.SelectedImageIndex = 4
                             i.ImageIndex = 4
@@ -399,7 +397,7 @@ Public Class Form1
 
                                 If Not i.Nodes.ContainsKey(CType(Info, DriveInfo).Name & kz) Then ' Check for duplicate files
                                     If File.Exists(CType(Info, DriveInfo).Name & kz) Then ' check if the file exist
-                                        Dim t As New TreeNode(kz.Substring(kz.LastIndexOf("\") + 1))
+                                        Dim t As New TreeNode(Path.GetFileName(kz))
                                         t.Tag = CType(Info, DriveInfo).Name & kz
                                         If kz.Substring(kz.Length - 4).ToLower = ".exe" Then
                                             ' Selects  different img depending on the type of file exe or not 
@@ -412,7 +410,7 @@ Public Class Form1
 
                                         i.Nodes.Add(t)
                                     ElseIf Directory.Exists(CType(Info, DriveInfo).Name & kz) Then 'Check if it is a directory
-                                        Dim tn As New TreeNode(kz.Substring(kz.LastIndexOf("\") + 1))
+                                        Dim tn As New TreeNode(Path.GetFileName(kz))
                                         tn.Tag = CType(Info, DriveInfo).Name & kz
                                         tn.SelectedImageIndex = 1
                                         tn.ImageIndex = 1
@@ -638,12 +636,12 @@ Public Class Form1
     Private Sub cmDelete_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmDelete.Click
 
         ' A drive node deletes the list file at its root, so after the rebuild that drive no
-        ' longer appears. Windows file names ignore case, so "usbdrive" matches "USBdrive".
+        ' longer appears.
         If SelectedNode.Parent Is Root Then
             Try
                 Dim theFile As String
                 theFile = SelectedNode.Tag.ToString
-                File.Delete(theFile & "usbdrive")
+                File.Delete(theFile & "USBdrive")
             Catch ex As Exception
 
             End Try
@@ -761,10 +759,10 @@ Public Class Form1
         If strPath.ToLower.IndexOf(FilePath.ToLower) = -1 Then
             Return
         End If
-        filename1 = strPath.Substring(strPath.LastIndexOf("\") + 1) 'Gets the filename from the strpath
-        ' Stores the path after the first backslash, e.g. "E:\Tools\a.exe" becomes "Tools\a.exe",
+        filename1 = Path.GetFileName(strPath) 'Gets the filename from the strpath
+        ' Stores the path past the drive root, e.g. "E:\Tools\a.exe" becomes "Tools\a.exe",
         ' the same relative form AddDrive reads.
-        UnixPath = strPath.Substring((strPath.IndexOf("\") + 1)) 'replaces all \\ to \ and the drive info
+        UnixPath = strPath.Substring(FilePath.Length) 'the path without the drive info
         Dim usbFileName As String
         Dim sr As StreamReader
         Dim sw As StreamWriter
@@ -797,7 +795,7 @@ Public Class Form1
             If Not notvalid Then 'checks to see if the file is valid if not thn proceed
                 ' When the file ends with a line break, as WriteLine leaves it, the last split
                 ' element is empty, so the new entry takes its place.
-                b(b.GetUpperBound(0)) = strPath.Substring((strPath.IndexOf("\") + 1))
+                b(b.GetUpperBound(0)) = strPath.Substring(FilePath.Length)
                 Dim newTree As New TreeNode(filename1)
                 newTree.Tag = strPath
                 If SelectedNode.Parent Is Root Then
@@ -850,7 +848,7 @@ Public Class Form1
             Exit Sub
         End If
 
-        DriveLetter = Filepath.Substring(0, 3) ' for checking the drive letter
+        DriveLetter = Path.GetPathRoot(Filepath) ' for checking the drive letter
         Dim sw As StreamWriter
         Try
 
@@ -863,19 +861,19 @@ Public Class Form1
             Next
             Dim ThisDrive As New DriveInfo(DriveLetter)
             Try
-                If File.Exists(DriveLetter & "usbdrive") Then
+                If File.Exists(DriveLetter & "USBdrive") Then
                     Exit Sub
                 Else
-                    sw = New StreamWriter(DriveLetter & "usbdrive", False) 'Creates the usbdrive file 
+                    sw = New StreamWriter(DriveLetter & "USBdrive", False) 'Creates the usbdrive file 
                 End If
 
             Catch ex1 As Exception
                 Try
                     DriveLetter = Application.UserAppDataPath
-                    If File.Exists(DriveLetter & "\usbdrive") Then
+                    If File.Exists(Path.Combine(DriveLetter, "USBdrive")) Then
                         Exit Sub
                     Else
-                        sw = New StreamWriter(DriveLetter & "\usbdrive", False) 'Creates the usbdrive file 
+                        sw = New StreamWriter(Path.Combine(DriveLetter, "USBdrive"), False) 'Creates the usbdrive file 
                     End If
                 Catch ex2 As Exception
                     Throw ex2
@@ -883,8 +881,8 @@ Public Class Form1
 
             End Try
             ' Picking just the root, e.g. "E:\", leaves the new list empty.
-            If Filepath.Length > 3 Then
-                sw.WriteLine(Filepath.Substring(3)) ' Writes the other directory information to the USBdrive
+            If Filepath.Length > ThisDrive.Name.Length Then
+                sw.WriteLine(Filepath.Substring(ThisDrive.Name.Length)) ' Writes the other directory information to the USBdrive
             End If
             sw.Close()
             AddDrive(ThisDrive) 'Add the drive as a node 
@@ -941,16 +939,16 @@ Public Class Form1
 
         Dim TempList As New ArrayList()
         AppDataPath = Application.UserAppDataPath 'Get the application app data path
-        AppDataPath = AppDataPath.Substring(0, AppDataPath.LastIndexOf("\"))
-        If File.Exists(AppDataPath & "\TODOList.txt") Then
-            sr = New StreamReader(AppDataPath & "\TODOList.txt")
+        AppDataPath = Path.GetDirectoryName(AppDataPath)
+        If File.Exists(Path.Combine(AppDataPath, "TODOList.txt")) Then
+            sr = New StreamReader(Path.Combine(AppDataPath, "TODOList.txt"))
             Mydata = New ArrayList()
             Try
                 While sr.Peek > 0
                     thisline = sr.ReadLine
                     ' The file holds one entry per line, with line breaks inside an entry stored
                     ' as this token; CloseTODO writes the reverse.
-                    thisline = thisline.Replace(":@~;'#", vbNewLine)
+                    thisline = thisline.Replace(":@~;'#", Environment.NewLine)
                     Mydata.Add(thisline) ' Adds lines to the array
                 End While
 
@@ -993,8 +991,8 @@ Public Class Form1
 
         Try
             AppDataPath = Application.UserAppDataPath
-            AppDataPath = AppDataPath.Substring(0, AppDataPath.LastIndexOf("\"))
-            sw = New StreamWriter((AppDataPath & "\TODOList.txt"), False)
+            AppDataPath = Path.GetDirectoryName(AppDataPath)
+            sw = New StreamWriter((Path.Combine(AppDataPath, "TODOList.txt")), False)
         Catch ex As Exception
             a = ex
         End Try
@@ -1003,7 +1001,7 @@ Public Class Form1
             For Each i As String In Mydata
                 If i <> "" OrElse New String((i.ToLower).ToCharArray) = "Not set#Add a TODO" Then
                     Try
-                        i = i.Replace(vbNewLine, ":@~;'#")
+                        i = i.Replace(Environment.NewLine, ":@~;'#")
                         sw.WriteLine(i)
                     Catch ex As Exception
                         a = ex
@@ -1079,13 +1077,12 @@ Public Class Form1
             ' Saving an edit with empty text leaves the entry removed, i.e. deletes it.
             If Not txtTODO.Text.Trim = "" Then
                 Mydata.Insert(ThisKey, ap)
+            End If
 
-                ' Clamps the index after removing the last entry so Populate stays in range.
-                If ThisKey > (Mydata.Count - 1) Then
-                    ThisKey = (Mydata.Count - 1)
-                    If ThisKey <= 1 Then btnLast.Enabled = False
-
-                End If
+            ' Clamps the index after removing the last entry so Populate stays in range.
+            If ThisKey > (Mydata.Count - 1) Then
+                ThisKey = (Mydata.Count - 1)
+                If ThisKey <= 1 Then btnLast.Enabled = False
 
             End If
         End If
@@ -1277,6 +1274,7 @@ Public Class Form1
         'Search google
         Dim FavoriteFolder As String
         FavoriteFolder = System.Environment.GetFolderPath(Environment.SpecialFolder.Favorites)
+        If FavoriteFolder = "" Then FavoriteFolder = Directory.CreateDirectory(Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "Favorites")).FullName
         Dim Filenames As String()
         Dim FavoriteNode As TreeNode
         Dim thefavorite As StreamReader
@@ -1319,7 +1317,7 @@ Public Class Form1
         Dim d As IO.StreamReader
         FolderList = Directory.GetDirectories(FavoritesFolder)
         For Each ij As String In FolderList
-            FavoriteChildNode = New TreeNode(ij.Substring(ij.LastIndexOf("\") + 1))
+            FavoriteChildNode = New TreeNode(Path.GetFileName(ij))
             Me.Tag = ""
             FavoriteChildNode.ImageIndex = 1
             FavoriteChildNode.SelectedImageIndex = 1
@@ -1348,7 +1346,7 @@ Public Class Form1
     Private Function FavoritesNode(ByVal Name As String, ByVal info As String()) As TreeNode
         If (Name.ToUpper.LastIndexOf(".INI")) = Name.Length - 4 Then Return Nothing
         Dim ShortName As String
-        ShortName = Name.Substring(Name.LastIndexOf("\") + 1)
+        ShortName = Path.GetFileName(Name)
         ShortName = ShortName.Substring(0, ShortName.Length - 4)
         Dim FavoriteNode As TreeNode
         For Each junk As String In info
