@@ -3,7 +3,7 @@
 # fresh temporary folder. Ends with the line "N passed, N failed"; exits non-zero on a failure.
 cd "$(dirname "$0")/.." || exit 1
 project=tests/TODO.Tests/TODO.Tests.vbproj
-dotnet build "$project" -nologo -v q -clp:ErrorsOnly || exit 1
+build=$(dotnet build "$project" -nologo -v q) || { echo "$build"; exit 1; }
 runner="$(dotnet msbuild "$project" -nologo -getProperty:NuGetPackageRoot)/xunit.runner.console/2.9.3/tools/net48/xunit.console.exe"
 log=$(mktemp)
 HOME=$(mktemp -d) FONTCONFIG_FILE="$PWD/src/fonts.conf" xvfb-run -a -s "-screen 0 1024x768x24" \

@@ -1,5 +1,3 @@
-Imports System.Reflection
-
 ''' <summary>Jobs 1, 3 and 12: the start, the saved place and USB disks.</summary>
 Public Class StartTests
     <Fact>
@@ -38,7 +36,6 @@ Public Class StartTests
         Dim disks As String = Path.GetTempFileName()
         Environment.SetEnvironmentVariable("WMI_DISKDRIVES", disks)
         Dim listed As String = Path.GetTempFileName()
-        Directory.CreateDirectory(AppData)
         Dim form As TODO.Form1 = Open()
         File.WriteAllText(Path.Combine(AppData, "USBdrive"), listed.Substring(1) & vbLf)
         Dim root As TreeNode = form.tvDrives.Nodes(0)

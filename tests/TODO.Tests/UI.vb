@@ -7,6 +7,9 @@ Imports System.Reflection
 Module UI
     ''' <summary>Where the program keeps the drives' fallback list, and above it TODOList.txt.</summary>
     Public ReadOnly AppData As String = Application.UserAppDataPath
+    Public ReadOnly TodoList As String = Path.Combine(Path.GetDirectoryName(AppData), "TODOList.txt")
+    ''' <summary>The list at the root drive, which the drive list tests write and remove.</summary>
+    Public Const RootList As String = "/USBdrive"
 
     Public Sub Pump(ByVal ms As Integer)
         Dim until As Date = Now.AddMilliseconds(ms)
@@ -29,7 +32,8 @@ Module UI
     ''' <summary>Removes the program's files, then opens Form1 as the application framework does.</summary>
     Public Function Open(Optional ByVal clean As Boolean = True) As TODO.Form1
         If clean Then
-            For Each f As String In {Path.Combine(AppData, "USBdrive"), Path.Combine(Path.GetDirectoryName(AppData), "TODOList.txt")}
+            Directory.CreateDirectory(AppData)
+            For Each f As String In {Path.Combine(AppData, "USBdrive"), RootList, TodoList}
                 File.Delete(f)
             Next
         End If
@@ -42,12 +46,13 @@ Module UI
     Public Sub Shut(ByVal form As Form)
         form.Close()
         form.Dispose()
+        File.Delete(RootList)
         Pump(50)
     End Sub
 
     ''' <summary>Raises a protected On... event method of a control, e.g. OnMouseDown.</summary>
-    Public Sub Raise(ByVal target As Control, ByVal method As String, ByVal e As EventArgs)
-        target.GetType().GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(target, New Object() {e})
+    Public Sub Raise(ByVal target As Object, ByVal method As String, ByVal e As EventArgs)
+        target.GetType().GetMethod(method, BindingFlags.Instance Or BindingFlags.NonPublic, Nothing, New Type() {e.GetType()}, Nothing).Invoke(target, New Object() {e})
         Application.DoEvents()
     End Sub
 
@@ -63,20 +68,20 @@ Module UI
     End Sub
 
     ''' <summary>
-    ''' Starts a timer that answers the next modal box once it is open: answer gets the box and
-    ''' closes it. The returned list holds each box's title and texts.
+    ''' Starts a timer that answers the next modal box once it is open, as a user would: answerBox
+    ''' gets the box and fills it in or closes it. The returned list holds each answered box. The
+    ''' timer gives up after ms milliseconds.
     ''' </summary>
-    Public Function Answer(ByVal answerBox As Action(Of Form)) As List(Of String)
-        Dim seen As New List(Of String)
+    Public Function Answer(ByVal answerBox As Action(Of Form), Optional ByVal ms As Integer = 8000) As List(Of Form)
+        Dim seen As New List(Of Form)
         Dim t As New Timer With {.Interval = 200}
+        Dim until As Date = Now.AddMilliseconds(ms)
         AddHandler t.Tick, Sub()
+                               If Now > until Then t.Stop()
                                For Each f As Form In Application.OpenForms
                                    If f.Modal AndAlso f.Visible Then
                                        t.Stop()
-                                       seen.Add(f.Text)
-                                       For Each c As Control In All(f)
-                                           seen.Add(c.Text)
-                                       Next
+                                       seen.Add(f)
                                        answerBox(f)
                                        Exit For
                                    End If
@@ -85,6 +90,27 @@ Module UI
         t.Start()
         Return seen
     End Function
+
+    ''' <summary>The text of a message box, which Mono draws instead of showing in a label.</summary>
+    Public Function Message(ByVal box As Form) As String
+        Return CStr(box.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(box))
+    End Function
+
+    ''' <summary>Types a path into an open-file dialog's file name box and presses Open.</summary>
+    Public Sub PickFile(ByVal box As Form, ByVal file As String)
+        For Each c As Control In All(box)
+            If TypeOf c Is ComboBox AndAlso CType(c, ComboBox).DropDownStyle = ComboBoxStyle.DropDown Then c.Text = file
+        Next
+        Press(box, "Open")
+    End Sub
+
+    ''' <summary>Selects a folder in a folder dialog's tree and presses OK.</summary>
+    Public Sub PickFolder(ByVal box As Form, ByVal folder As String)
+        For Each c As Control In All(box)
+            If TypeOf c Is TreeView Then c.GetType().GetProperty("SelectedPath", BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).SetValue(c, folder, Nothing)
+        Next
+        Press(box, "OK")
+    End Sub
 
     ''' <summary>Every control on a form, nested ones included.</summary>
     Public Function All(ByVal parent As Control) As List(Of Control)
@@ -106,4 +132,33 @@ Module UI
         Next
         Throw New InvalidOperationException("No button " & text & " on " & box.Text)
     End Sub
+
+    ''' <summary>
+    ''' Puts an opener named xdg-open first on the PATH, where Mono looks for the system's opener;
+    ''' it writes each path it is handed as a line of the returned file.
+    ''' </summary>
+    Public Function FakeOpener() As String
+        Dim dir As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Directory.CreateDirectory(dir)
+        Dim opened As String = Path.Combine(dir, "opened")
+        File.WriteAllText(Path.Combine(dir, "xdg-open"), "#!/bin/sh" & vbLf & "echo ""$1"" >> '" & opened & "'" & vbLf)
+        Process.Start("chmod", "+x " & Path.Combine(dir, "xdg-open")).WaitForExit()
+        Environment.SetEnvironmentVariable("PATH", dir & ":" & Environment.GetEnvironmentVariable("PATH"))
+        Return opened
+    End Function
+
+    ''' <summary>Lines the fake opener has written so far.</summary>
+    Public Function Opened(ByVal file As String) As String()
+        Return If(IO.File.Exists(file), IO.File.ReadAllLines(file), New String() {})
+    End Function
+
+    ''' <summary>A new folder under /tmp with these empty files, for the drive lists.</summary>
+    Public Function Folder(ByVal ParamArray files As String()) As String
+        Dim dir As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Directory.CreateDirectory(dir)
+        For Each f As String In files
+            File.WriteAllText(Path.Combine(dir, f), "")
+        Next
+        Return dir
+    End Function
 End Module
