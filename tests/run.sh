@@ -12,5 +12,5 @@ status=${PIPESTATUS[0]}
 total=$(grep -o 'Total: [0-9]*' "$log" | tail -1 | grep -o '[0-9]*')
 failed=$(( $(grep -o 'Failed: [0-9]*' "$log" | tail -1 | grep -o '[0-9]*') + $(grep -o 'Errors: [0-9]*' "$log" | tail -1 | grep -o '[0-9]*') ))
 skipped=$(grep -o 'Skipped: [0-9]*' "$log" | tail -1 | grep -o '[0-9]*')
-echo "$(( ${total:-0} - failed - ${skipped:-0} )) passed, $failed failed"
+echo "$(( ${total:-0} - failed - ${skipped:-0} )) passed, $failed failed, ${skipped:-0} skipped"
 [ "$status" -eq 0 ] && [ "${total:-0}" -gt 0 ]

@@ -104,13 +104,27 @@ Module UI
         Press(box, "Open")
     End Sub
 
-    ''' <summary>Selects a folder in a folder dialog's tree and presses OK.</summary>
+    ''' <summary>Opens a folder dialog's tree down to a folder, selects it and presses OK.</summary>
     Public Sub PickFolder(ByVal box As Form, ByVal folder As String)
-        For Each c As Control In All(box)
-            If TypeOf c Is TreeView Then c.GetType().GetProperty("SelectedPath", BindingFlags.Instance Or BindingFlags.NonPublic Or BindingFlags.Public).SetValue(c, folder, Nothing)
-        Next
+        Dim tree As TreeView = All(box).OfType(Of TreeView)().First()
+        Dim node As TreeNode = Find(tree.Nodes, folder, 0)
+        tree.SelectedNode = node
         Press(box, "OK")
     End Sub
+
+    ''' <summary>Expands the nodes on the way to a folder, as a user opens them.</summary>
+    Private Function Find(ByVal nodes As TreeNodeCollection, ByVal folder As String, ByVal depth As Integer) As TreeNode
+        For Each n As TreeNode In nodes
+            Dim real As String = CStr(n.GetType().GetProperty("RealPath").GetValue(n, Nothing))
+            If real = folder Then Return n
+            If depth = 0 OrElse real.EndsWith("://") OrElse folder.StartsWith(real.TrimEnd("/"c) & "/") Then
+                n.Expand()
+                Dim found As TreeNode = Find(n.Nodes, folder, depth + 1)
+                If found IsNot Nothing Then Return found
+            End If
+        Next
+        Return Nothing
+    End Function
 
     ''' <summary>Every control on a form, nested ones included.</summary>
     Public Function All(ByVal parent As Control) As List(Of Control)
