@@ -62,7 +62,7 @@ Namespace System.Management
             text = queryString
         End Sub
 
-        Public ReadOnly Property QueryString() As String
+        Friend ReadOnly Property QueryString() As String
             Get
                 Return text
             End Get
@@ -141,7 +141,6 @@ Namespace System.Management
     ''' (__InstanceDeletionEvent).
     ''' </summary>
     Public Class ManagementEventWatcher
-        Implements IDisposable
         Private worker As Thread
         Private ReadOnly stopped As New ManualResetEvent(False)
 
@@ -180,10 +179,6 @@ Namespace System.Management
 
         Public Sub [Stop]()
             stopped.Set()
-        End Sub
-
-        Public Sub Dispose() Implements IDisposable.Dispose
-            [Stop]()
         End Sub
     End Class
 

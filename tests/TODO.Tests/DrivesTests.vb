@@ -6,10 +6,6 @@ Public Class DrivesTests
         Return file
     End Function
 
-    Private Shared Function Labels(ByVal node As TreeNode) As String()
-        Return node.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text).ToArray()
-    End Function
-
     <Fact>
     Public Sub ListGivesNodesDropsBlankLinesAndSkipsMissingFiles()
         Dim dir As String = Folder("a.txt", "b.exe")

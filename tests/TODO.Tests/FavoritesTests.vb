@@ -8,10 +8,6 @@ Public Class FavoritesTests
         IO.File.WriteAllText(file, "[DEFAULT]" & vbCrLf & "BASEURL=" & url & vbCrLf & "[InternetShortcut]" & vbCrLf & "URL=" & url & vbCrLf)
     End Sub
 
-    Private Shared Function Labels(ByVal node As TreeNode) As String()
-        Return node.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text).ToArray()
-    End Function
-
     <Fact>
     Public Sub LinksOfTheFolderAndItsSubfoldersAreListedAndReloaded()
         If Directory.Exists(Favorites) Then Directory.Delete(Favorites, True)

@@ -126,6 +126,11 @@ Module UI
         Return Nothing
     End Function
 
+    ''' <summary>The texts of a tree node's children.</summary>
+    Public Function Labels(ByVal node As TreeNode) As String()
+        Return node.Nodes.Cast(Of TreeNode)().Select(Function(n) n.Text).ToArray()
+    End Function
+
     ''' <summary>Every control on a form, nested ones included.</summary>
     Public Function All(ByVal parent As Control) As List(Of Control)
         Dim found As New List(Of Control)
