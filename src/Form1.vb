@@ -376,8 +376,9 @@ Public Class Form1
                         ' A drive with no list file gets no node at all.
                         If d = "None" Then Exit Sub
 
-                        ' The node shows the root of the list file path, the drive root. The Tag holds the DriveInfo name, which other handlers join
-                        ' with list lines to build full paths.
+                        ' The node shows the root of the list file path, the drive root. The Tag
+                        ' holds the DriveInfo name, which other handlers join with list lines to
+                        ' build full paths.
                         i = New TreeNode(Path.GetPathRoot(d))
                         If IsNetwork Then
                             i.SelectedImageIndex = 4

@@ -9,8 +9,7 @@ log=$(mktemp)
 HOME=$(mktemp -d) FONTCONFIG_FILE="$PWD/src/fonts.conf" xvfb-run -a -s "-screen 0 1024x768x24" \
     mono "$runner" tests/TODO.Tests/bin/Debug/net48/TODO.Tests.dll -parallel none -noshadow "$@" | tee "$log"
 status=${PIPESTATUS[0]}
-total=$(grep -o 'Total: [0-9]*' "$log" | tail -1 | grep -o '[0-9]*')
-failed=$(( $(grep -o 'Failed: [0-9]*' "$log" | tail -1 | grep -o '[0-9]*') + $(grep -o 'Errors: [0-9]*' "$log" | tail -1 | grep -o '[0-9]*') ))
-skipped=$(grep -o 'Skipped: [0-9]*' "$log" | tail -1 | grep -o '[0-9]*')
-echo "$(( ${total:-0} - failed - ${skipped:-0} )) passed, $failed failed, ${skipped:-0} skipped"
-[ "$status" -eq 0 ] && [ "${total:-0}" -gt 0 ]
+count() { grep -o "$1: [0-9]*" "$log" | tail -1 | grep -o '[0-9]*' || echo 0; }
+total=$(count Total) failed=$(( $(count Failed) + $(count Errors) )) skipped=$(count Skipped)
+echo "$(( total - failed - skipped )) passed, $failed failed, $skipped skipped"
+[ "$status" -eq 0 ] && [ "$total" -gt 0 ]
