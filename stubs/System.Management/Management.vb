@@ -141,7 +141,6 @@ Namespace System.Management
     ''' (__InstanceDeletionEvent).
     ''' </summary>
     Public Class ManagementEventWatcher
-        Private worker As Thread
         Private ReadOnly stopped As New ManualResetEvent(False)
 
         Public Property Query() As WqlEventQuery
@@ -153,7 +152,7 @@ Namespace System.Management
             Dim seconds As Double = If(m.Success, Double.Parse(m.Groups(1).Value, Globalization.CultureInfo.InvariantCulture), 1)
             Dim known As List(Of DiskLine) = DiskLine.ReadAll()
             stopped.Reset()
-            worker = New Thread(Sub() Poll(known, CInt(seconds * 1000)))
+            Dim worker As New Thread(Sub() Poll(known, CInt(seconds * 1000)))
             worker.IsBackground = True
             worker.Start()
         End Sub
