@@ -60,6 +60,7 @@ Public Class Form1
 
         CloseTODO()
         m_USB.Stop()
+        nUSB.Visible = False
     End Sub
 
     Public Sub New()
@@ -564,6 +565,7 @@ Public Class Form1
             End If
             Dim p As New Process
             p.StartInfo.FileName = PAPath
+            If Environment.OSVersion.Platform = PlatformID.Unix Then p.StartInfo = New ProcessStartInfo("xdg-open", """" & PAPath & """")
             Try
                 p.Start() ' Starts the file not required for directory
             Catch ex As Exception
@@ -636,13 +638,13 @@ Public Class Form1
     End Sub
     Private Sub cmDelete_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmDelete.Click
 
-        ' A drive node deletes the list file at its root, so after the rebuild that drive no
-        ' longer appears.
+        ' A drive node deletes its list file, at its root or in the app data folder as
+        ' GetUSBDriveFilePath names it, so after the rebuild that drive no longer appears.
         If SelectedNode.Parent Is Root Then
             Try
                 Dim theFile As String
-                theFile = SelectedNode.Tag.ToString
-                File.Delete(theFile & "USBdrive")
+                theFile = GetUSBDriveFilePath(SelectedNode.Tag.ToString)
+                If theFile <> "None" Then File.Delete(theFile)
             Catch ex As Exception
 
             End Try
@@ -1384,6 +1386,7 @@ Public Class Form1
                     End If
                     Dim p As New Process
                     p.StartInfo.FileName = InternetPAth
+                    If Environment.OSVersion.Platform = PlatformID.Unix Then p.StartInfo = New ProcessStartInfo("xdg-open", """" & InternetPAth & """")
                     Try
                         p.Start() ' Starts the file not required for directory
                     Catch ex As Exception

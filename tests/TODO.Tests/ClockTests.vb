@@ -50,6 +50,7 @@ Public Class ClockTests
         form.cmiClose.PerformClick()
         Pump(50)
         Assert.True(form.IsDisposed)
+        Assert.False(form.nUSB.Visible)
         Assert.True(File.Exists(TodoList))
     End Sub
 End Class

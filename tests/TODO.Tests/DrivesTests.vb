@@ -63,19 +63,19 @@ Public Class DrivesTests
         Dim dir As String = Folder("a.txt", "b.txt")
         Dim rel As String = dir.Substring(1) & "/"
         Dim form As TODO.Form1 = Open()
-        ListIn(RootList, rel & "a.txt", rel & "b.txt")
+        Dim list As String = ListIn(Path.Combine(AppData, "USBdrive"), rel & "a.txt", rel & "b.txt")
         form.cmRefresh.PerformClick()
         Dim drive As TreeNode = form.tvDrives.Nodes(0).Nodes(0)
         RightClick(form.tvDrives, drive.Nodes(0))
         form.cmEdit.Close()
         form.cmDelete.PerformClick()
         Assert.Equal({"b.txt"}, Labels(drive))
-        Assert.Equal({rel & "b.txt"}, File.ReadAllLines(RootList))
+        Assert.Equal({rel & "b.txt"}, File.ReadAllLines(list))
 
         RightClick(form.tvDrives, drive)
         form.cmEdit.Close()
         form.cmDelete.PerformClick()
-        Assert.False(File.Exists(RootList))
+        Assert.False(File.Exists(list))
         Assert.Equal(0, form.tvDrives.Nodes(0).Nodes.Count)
         Shut(form)
     End Sub

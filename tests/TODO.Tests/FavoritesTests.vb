@@ -45,7 +45,7 @@ Public Class FavoritesTests
         Shut(form)
     End Sub
 
-    <Fact(Skip:="Mono 6.8's shell execute does not reach xdg-open here: Process.Start of a file, folder or link fails")>
+    <Fact>
     Public Sub EntriesAndLinksAreHandedToTheSystemOpener()
         Dim opener As String = FakeOpener()
         Dim dir As String = Folder("a.txt")
