@@ -1,6 +1,6 @@
 #!/bin/bash
 # Builds the program and its tests, then runs every test under Mono inside Xvfb, with HOME in a
-# fresh temporary folder. Ends with the line "N passed, N failed"; exits non-zero on a failure.
+# fresh temporary folder. Ends with the line "N passed, N failed, N skipped"; exits non-zero on a failure.
 cd "$(dirname "$0")/.." || exit 1
 project=tests/TODO.Tests/TODO.Tests.vbproj
 build=$(dotnet build "$project" -nologo -v q) || { echo "$build"; exit 1; }

@@ -153,7 +153,7 @@ Module UI
     End Sub
 
     ''' <summary>
-    ''' Puts an opener named xdg-open first on the PATH, where Mono looks for the system's opener;
+    ''' Puts an opener named xdg-open first on the PATH, where the program finds it off Windows;
     ''' it writes each path it is handed as a line of the returned file.
     ''' </summary>
     Public Function FakeOpener() As String
