@@ -59,7 +59,7 @@ Public Class Form1
         My.Settings.Save()
 
         CloseTODO()
-        m_USB.Stop()
+        If Not m_USB Is Nothing Then m_USB.Stop()
         nUSB.Visible = False
     End Sub
 
@@ -235,8 +235,10 @@ Public Class Form1
         Select Case theUsbKey
             Case "__InstanceCreationEvent" 'The device is inserted
                 If CStr(o("InterfaceType")) = "USB" Then
-                    NetworkName = GetDriveLetterFromDisk(o("Name")) & "\"
-                    AddDrive(New DriveInfo(NetworkName)) 'Add the device as a node
+                    ' One drive for each of the disk's volumes; a disk with no volume yet adds none.
+                    For Each NetworkName In GetDriveLetterFromDisk(o("Name")).Split(New Char() {","c}, StringSplitOptions.RemoveEmptyEntries)
+                        AddDrive(New DriveInfo(NetworkName & "\")) 'Add the device as a node
+                    Next
                     If Not expanded Then
                         SetTheTab = ThisTab.USBDrives
                         SetSize()
@@ -401,6 +403,7 @@ Public Class Form1
                                     If File.Exists(CType(Info, DriveInfo).Name & kz) Then ' check if the file exist
                                         Dim t As New TreeNode(Path.GetFileName(kz))
                                         t.Tag = CType(Info, DriveInfo).Name & kz
+                                        t.Name = CType(Info, DriveInfo).Name & kz
                                         If kz.Substring(kz.Length - 4).ToLower = ".exe" Then
                                             ' Selects  different img depending on the type of file exe or not 
                                             t.SelectedImageIndex = 7
@@ -414,6 +417,7 @@ Public Class Form1
                                     ElseIf Directory.Exists(CType(Info, DriveInfo).Name & kz) Then 'Check if it is a directory
                                         Dim tn As New TreeNode(Path.GetFileName(kz))
                                         tn.Tag = CType(Info, DriveInfo).Name & kz
+                                        tn.Name = CType(Info, DriveInfo).Name & kz
                                         tn.SelectedImageIndex = 1
                                         tn.ImageIndex = 1
                                         i.Nodes.Add(tn)
@@ -569,7 +573,7 @@ Public Class Form1
             Try
                 p.Start() ' Starts the file not required for directory
             Catch ex As Exception
-
+                Throw
             End Try
 
         Catch ex3 As System.ComponentModel.Win32Exception
@@ -796,8 +800,9 @@ Public Class Form1
             Next
 
             If Not notvalid Then 'checks to see if the file is valid if not thn proceed
-                ' When the file ends with a line break, as WriteLine leaves it, the last split
-                ' element is empty, so the new entry takes its place.
+                ' The new entry goes in an added last element; the empty one that a final line
+                ' break leaves is skipped when the file is written.
+                ReDim Preserve b(b.Length)
                 b(b.GetUpperBound(0)) = strPath.Substring(FilePath.Length)
                 Dim newTree As New TreeNode(filename1)
                 newTree.Tag = strPath
@@ -1076,14 +1081,16 @@ Public Class Form1
 
             End If
             ap = lblDate.Text & "#" & txtTODO.Text.Trim.Replace("#", "~|12|~")
-            Mydata.Remove(Mydata.Item(ThisKey))
+            Mydata.RemoveAt(ThisKey)
             ' Saving an edit with empty text leaves the entry removed, i.e. deletes it.
             If Not txtTODO.Text.Trim = "" Then
                 Mydata.Insert(ThisKey, ap)
             End If
 
-            ' Clamps the index after removing the last entry so Populate stays in range.
+            ' Clamps the index after removing the last entry so Populate stays in range; an
+            ' emptied list gets the placeholder back, as at the start.
             If ThisKey > (Mydata.Count - 1) Then
+                If Mydata.Count = 0 Then Mydata.Add("Not set#Add a TODO")
                 ThisKey = (Mydata.Count - 1)
                 If ThisKey <= 1 Then btnLast.Enabled = False
 
@@ -1146,9 +1153,9 @@ Public Class Form1
 
         Else
 
-            ' Only the time of day is compared, to the second, so the alarm fires on the tick
-            ' whose clock text matches.
-            If AlarmTime.ToLongTimeString = Now.ToLongTimeString Then ' Checks for comparison
+            ' The alarm fires on the first tick at or after its time, so a skipped second still
+            ' rings.
+            If Now >= AlarmTime Then ' Checks for comparison
                 AlarmSet = False ' Turns off the alram
                 nudSecond.Value = 0
                 nudMinutes.Value = 0
@@ -1300,6 +1307,7 @@ Public Class Form1
         For Each d As String In Filenames
             thefavorite = New StreamReader(d)
             spelt = ((thefavorite.ReadToEnd).Split(vbNewLine))
+            thefavorite.Close()
             FavoriteNode = FavoritesNode(d, spelt)
             If Not FavoriteNode Is Nothing Then
                 FavoriteRoot.Nodes.Add(FavoriteNode)
@@ -1328,6 +1336,7 @@ Public Class Form1
             For Each junk As String In FavoriteFiles
                 d = New StreamReader(junk)
                 tempFiles = ((d.ReadToEnd).Split(vbNewLine))
+                d.Close()
                 FavoriteNode = FavoritesNode(junk, tempFiles)
                 If Not FavoriteNode Is Nothing Then
                     FavoriteChildNode.Nodes.Add(FavoriteNode)

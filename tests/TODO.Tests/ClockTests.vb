@@ -52,5 +52,17 @@ Public Class ClockTests
         Assert.True(form.IsDisposed)
         Assert.False(form.nUSB.Visible)
         Assert.True(File.Exists(TodoList))
+
+        ' A load that fails before the USB watcher starts: Favorites is a file, not a folder.
+        Dim favorites As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "Favorites")
+        If Directory.Exists(favorites) Then Directory.Delete(favorites, True)
+        File.WriteAllText(favorites, "")
+        Try
+            form = Open()
+            form.Close()
+            Assert.True(form.IsDisposed)
+        Finally
+            File.Delete(favorites)
+        End Try
     End Sub
 End Class

@@ -29,7 +29,9 @@ Public Class DrivesTests
         Dim dir As String = Folder("a.txt", "b.txt")
         Dim rel As String = dir.Substring(1) & "/"
         Dim form As TODO.Form1 = Open()
-        Dim list As String = ListIn(Path.Combine(AppData, "USBdrive"), rel & "a.txt")
+        ' A list whose last line has no line break.
+        Dim list As String = Path.Combine(AppData, "USBdrive")
+        File.WriteAllText(list, rel & "a.txt")
         form.cmRefresh.PerformClick()
         Dim drive As TreeNode = form.tvDrives.Nodes(0).Nodes(0)
         RightClick(form.tvDrives, drive)

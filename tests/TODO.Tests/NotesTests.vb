@@ -50,6 +50,16 @@ Public Class NotesTests
         Dim lines As String() = File.ReadAllLines(TodoList)
         Assert.Single(lines)
         Assert.EndsWith("#first", lines(0))
+
+        ' The only note saved empty, then a new one.
+        form = Open(False)
+        form.TabControl1.SelectedIndex = 2
+        Write(form, form.btnEdit, "")
+        Write(form, form.btnNew, "second")
+        Shut(form)
+        lines = File.ReadAllLines(TodoList)
+        Assert.EndsWith("#second", lines(0))
+        Assert.Equal(2, lines.Length)
     End Sub
 
     <Fact>
@@ -71,6 +81,8 @@ Public Class NotesTests
         Dim text As String = ""
         Dim ring As Date = Now.AddSeconds(2)
         form.btnSet.PerformClick()
+        ' A busy UI thread lets the timer skip the alarm's second.
+        Threading.Thread.Sleep(3200)
         Answer(Sub(box)
                    text = Message(box)
                    Press(box, "OK")

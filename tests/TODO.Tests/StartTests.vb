@@ -52,6 +52,11 @@ Public Class StartTests
             Assert.Equal("/", root.Nodes(0).Text)
             Assert.Equal(Path.GetFileName(listed), root.Nodes(0).Nodes(0).Text)
 
+            ' A USB disk whose volume is not mounted yet adds no drive and leaves the watcher running.
+            File.AppendAllText(disks, "\\.\PHYSICALDRIVE3|USB|" & vbLf)
+            Pump(1500)
+            Assert.Single(root.Nodes)
+
             File.Delete(Path.Combine(AppData, "USBdrive"))
             File.WriteAllText(disks, "\\.\PHYSICALDRIVE2|SCSI|/" & vbLf)
             Assert.True(WaitFor(Function() root.Nodes.Count = 0))

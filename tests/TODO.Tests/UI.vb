@@ -77,7 +77,10 @@ Module UI
         Dim t As New Timer With {.Interval = 200}
         Dim until As Date = Now.AddMilliseconds(ms)
         AddHandler t.Tick, Sub()
-                               If Now > until Then t.Stop()
+                               If Now > until Then
+                                   t.Stop()
+                                   Return
+                               End If
                                For Each f As Form In Application.OpenForms
                                    If f.Modal AndAlso f.Visible Then
                                        t.Stop()
