@@ -8,11 +8,11 @@ Public Class Form1
         Editing = 2
     End Enum
     Private Enum ThisTab
-        NotSet = CInt(4)
-        Todo = CInt(2)
-        USBDrives = CInt(0)
-        Favorites = CInt(1)
-        Alarm = CInt(3)
+        NotSet = 4
+        Todo = 2
+        USBDrives = 0
+        Favorites = 1
+        Alarm = 3
     End Enum
 
     ' Can only have these ThisTab values
@@ -570,11 +570,7 @@ Public Class Form1
             Dim p As New Process
             p.StartInfo.FileName = PAPath
             If Environment.OSVersion.Platform = PlatformID.Unix Then p.StartInfo = New ProcessStartInfo("xdg-open", """" & PAPath & """")
-            Try
-                p.Start() ' Starts the file not required for directory
-            Catch ex As Exception
-                Throw
-            End Try
+            p.Start() ' Starts the file not required for directory
 
         Catch ex3 As System.ComponentModel.Win32Exception
 
@@ -632,7 +628,6 @@ Public Class Form1
         Catch ex5 As Exception
 
         End Try
-        Exit Sub
     End Sub
 
     'Contect menus that can be displayed when you right click with no node selected
@@ -714,12 +709,9 @@ Public Class Form1
     Private Sub cmFile_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmFile.Click, cmFolder.Click
         ' The system doc plus everything to the left of the node selected 
         Dim FilePath As String
-        Dim FileName As String
-        Dim PreviousValue As String
 
         If SelectedNode Is Root Then Exit Sub 'Root node do nothing
 
-        PreviousValue = SelectedNode.Tag.ToString
         If SelectedNode.Parent Is Root Then
             FilePath = SelectedNode.Tag.ToString
         Else
@@ -728,11 +720,9 @@ Public Class Form1
 
         Dim notvalid As Boolean
         Dim MyDocs As String
-        Dim strDir As String
         Dim filename1 As String
         Dim strPath As String
         Dim UnixPath As String ' used as on the cmnFile.filename (path+filename) but using only / as separator
-        Dim PathArray() As String ' holds the buns content
 
         MyDocs = My.Computer.FileSystem.SpecialDirectories.MyDocuments
         If FilePath.ToLower = MyDocs.Substring(0, 3).ToLower Then 'This incase it is selected the root node (but it does not work properly in windows)
@@ -942,10 +932,8 @@ Public Class Form1
 
         Dim thisline As String
         Dim sr As StreamReader
-        Dim a As Exception 'Holdds the error message
         Dim AppDataPath As String 'Gets the AppDataPata from the form
 
-        Dim TempList As New ArrayList()
         AppDataPath = Application.UserAppDataPath 'Get the application app data path
         AppDataPath = Path.GetDirectoryName(AppDataPath)
         If File.Exists(Path.Combine(AppDataPath, "TODOList.txt")) Then
@@ -962,7 +950,6 @@ Public Class Form1
 
 
             Catch ex As Exception
-                a = ex
             Finally
                 Try
                     sr.Close()
@@ -995,30 +982,26 @@ Public Class Form1
     Private Sub CloseTODO()
         Dim AppDataPath As String
         Dim sw As StreamWriter
-        Dim a As Exception
 
         Try
             AppDataPath = Application.UserAppDataPath
             AppDataPath = Path.GetDirectoryName(AppDataPath)
-            sw = New StreamWriter((Path.Combine(AppDataPath, "TODOList.txt")), False)
+            sw = New StreamWriter(Path.Combine(AppDataPath, "TODOList.txt"), False)
         Catch ex As Exception
-            a = ex
         End Try
 
         Try
             For Each i As String In Mydata
-                If i <> "" OrElse New String((i.ToLower).ToCharArray) = "Not set#Add a TODO" Then
+                If i <> "" OrElse i.ToLower = "Not set#Add a TODO" Then
                     Try
                         i = i.Replace(Environment.NewLine, ":@~;'#")
                         sw.WriteLine(i)
                     Catch ex As Exception
-                        a = ex
                     End Try
                 End If
 
             Next
         Catch ex As Exception
-            a = ex
         Finally
             Try
                 sw.Close()
