@@ -165,13 +165,13 @@ Public Class Form1
             Select Case SetTheTab
                 Case ThisTab.NotSet
                 Case ThisTab.Alarm
-                    TabControl1.SelectedIndex = 3
+                    TabControl1.SelectedIndex = ThisTab.Alarm
                 Case ThisTab.Todo
-                    TabControl1.SelectedIndex = 2
+                    TabControl1.SelectedIndex = ThisTab.Todo
                 Case ThisTab.USBDrives
-                    TabControl1.SelectedIndex = 0
+                    TabControl1.SelectedIndex = ThisTab.USBDrives
                 Case ThisTab.Favorites
-                    TabControl1.SelectedIndex = 1
+                    TabControl1.SelectedIndex = ThisTab.Favorites
 
             End Select
             SetTheTab = ThisTab.NotSet
@@ -181,7 +181,7 @@ Public Class Form1
     End Sub
 
     Private Sub TabControl1_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.SelectedIndexChanged
-        If TabControl1.SelectedIndex = 2 Then
+        If TabControl1.SelectedIndex = ThisTab.Todo Then
             GroupBox1.Enabled = True
         Else
             GroupBox1.Enabled = False
@@ -505,11 +505,11 @@ Public Class Form1
 
     End Sub
     ''' <summary>
-    ''' Enter (character 13) opens the selected node the same way as the Open menu.
+    ''' Enter opens the selected node the same way as the Open menu.
     ''' </summary>
     Private Sub tvDrives_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles tvDrives.KeyPress
         'Trying to find the enter key
-        If Asc(e.KeyChar) = 13 Then
+        If e.KeyChar = ControlChars.Cr Then
             Node_Response(tvDrives.SelectedNode)
         End If
     End Sub
