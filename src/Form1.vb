@@ -49,7 +49,7 @@ Public Class Form1
     Private AlarmTime As Date
 
     Private FavoriteRoot As TreeNode
-    Private FavaritesClick As Boolean
+    Private FavoritesClick As Boolean
     Private FavoriteNode As TreeNode
 
 
@@ -224,20 +224,20 @@ Public Class Form1
     ''' Select. Only disks whose InterfaceType is "USB" are acted on.
     ''' </summary>
     Private Sub USBArrived(ByVal sender As Object, ByVal e As System.Management.EventArrivedEventArgs) Handles m_USB.EventArrived
-        Dim pdo As ManagementBaseObject
-        Dim theUsbKey As String
-        Dim NetworkName As String
-        Dim o As ManagementBaseObject
-        pdo = e.NewEvent
-        o = pdo("TargetInstance")
-        theUsbKey = pdo.ClassPath.ClassName
+        Dim DiskEvent As ManagementBaseObject
+        Dim EventClassName As String
+        Dim VolumeName As String
+        Dim Disk As ManagementBaseObject
+        DiskEvent = e.NewEvent
+        Disk = DiskEvent("TargetInstance")
+        EventClassName = DiskEvent.ClassPath.ClassName
 
-        Select Case theUsbKey
+        Select Case EventClassName
             Case "__InstanceCreationEvent" 'The device is inserted
-                If CStr(o("InterfaceType")) = "USB" Then
+                If CStr(Disk("InterfaceType")) = "USB" Then
                     ' One drive for each of the disk's volumes; a disk with no volume yet adds none.
-                    For Each NetworkName In GetDriveLetterFromDisk(o("Name")).Split(New Char() {","c}, StringSplitOptions.RemoveEmptyEntries)
-                        AddDrive(New DriveInfo(NetworkName & "\")) 'Add the device as a node
+                    For Each VolumeName In GetDriveLetterFromDisk(Disk("Name")).Split(New Char() {","c}, StringSplitOptions.RemoveEmptyEntries)
+                        AddDrive(New DriveInfo(VolumeName & "\")) 'Add the device as a node
                     Next
                     If Not expanded Then
                         SetTheTab = ThisTab.USBDrives
@@ -247,18 +247,18 @@ Public Class Form1
             ' On removal the whole drive list is rebuilt from DriveInfo.GetDrives, so the departed
             ' drive drops out without its letter being needed.
             Case "__InstanceDeletionEvent" ' The device is removed
-                If CStr(o("InterfaceType")) = "USB" Then
-                    DeleteDrive() 'delete the node
+                If CStr(Disk("InterfaceType")) = "USB" Then
+                    RefreshDrives() 'rebuild the list
                     ' BeginInvoke calls run on the UI thread in the order they were queued, so
-                    ' this Expand runs after the rebuild that DeleteDrive queued just before it.
+                    ' this Expand runs after the rebuild that RefreshDrives queued just before it.
                     If Me.InvokeRequired Then
-                        Me.BeginInvoke(New ExpandRootDelegate(AddressOf inVokeRootExpand))
+                        Me.BeginInvoke(New ExpandRootDelegate(AddressOf ExpandRootOnThisThread))
                     Else
                         Root.Expand()
 
                     End If
 
-                    If CStr(o("Name")) = USBDriveName Then
+                    If CStr(Disk("Name")) = USBDriveName Then
                         USBDriveLetter = ""
                         USBDriveName = ""
                     End If
@@ -266,7 +266,7 @@ Public Class Form1
 
         End Select
     End Sub
-    Private Sub inVokeRootExpand()
+    Private Sub ExpandRootOnThisThread()
         Root.Expand()
     End Sub
     ''' <summary>
@@ -328,16 +328,16 @@ Public Class Form1
     ''' </summary>
     Private Function GetUSBDriveFilePath(ByVal Drive As String) As String
         Dim newDrive As String
-        Dim ThisDrive As String
+        Dim AppDataPath As String
         newDrive = Drive & "USBdrive"
-        ThisDrive = Application.UserAppDataPath
-        Dim warninig As String
-        warninig = Path.GetPathRoot(ThisDrive) 'Gets the drive root of ThisDrive
+        AppDataPath = Application.UserAppDataPath
+        Dim AppDataRoot As String
+        AppDataRoot = Path.GetPathRoot(AppDataPath) 'Gets the drive root of AppDataPath
         If File.Exists(newDrive) And Drive.ToLower <> "c:\" Then
             Return newDrive
-        ElseIf warninig.ToLower = Path.GetPathRoot(newDrive).ToLower Then
-            If File.Exists(Path.Combine(ThisDrive, "USBdrive")) Then
-                Return Path.Combine(ThisDrive, "USBdrive")
+        ElseIf AppDataRoot.ToLower = Path.GetPathRoot(newDrive).ToLower Then
+            If File.Exists(Path.Combine(AppDataPath, "USBdrive")) Then
+                Return Path.Combine(AppDataPath, "USBdrive")
             End If
             Return "None"
         End If
@@ -350,13 +350,13 @@ Public Class Form1
     ''' "E:\Tools\app.exe".
     ''' </summary>
     Private Sub AddDrive(ByVal Info As Object)
-        Dim i As TreeNode
+        Dim DriveNode As TreeNode
         Dim IsNetwork As Boolean
         Dim AddString As String
         Dim sr As StreamReader
         Dim sw As StreamWriter
         Dim SaveDrive As Boolean
-        Dim d As String
+        Dim ListFile As String
         If Me.InvokeRequired Then ' The application is not thread safe so invoke on the main thread
             Dim dlg As New AddDriveDelegate(AddressOf AddDriveOnThisThread)
             Me.BeginInvoke(dlg, New Object() {Info})
@@ -373,38 +373,38 @@ Public Class Form1
                 Case DriveType.Removable, DriveType.Fixed, DriveType.Network
 
                     Try
-                        d = GetUSBDriveFilePath(CType(Info, DriveInfo).Name)
-                        Dim kz As String
+                        ListFile = GetUSBDriveFilePath(CType(Info, DriveInfo).Name)
+                        Dim ListLine As String
 
                         ' A drive with no list file gets no node at all.
-                        If d = "None" Then Exit Sub
+                        If ListFile = "None" Then Exit Sub
 
                         ' The node shows the root of the list file path, the drive root. The Tag
                         ' holds the DriveInfo name, which other handlers join with list lines to
                         ' build full paths.
-                        i = New TreeNode(Path.GetPathRoot(d))
+                        DriveNode = New TreeNode(Path.GetPathRoot(ListFile))
                         If IsNetwork Then
-                            i.SelectedImageIndex = 4
-                            i.ImageIndex = 4
+                            DriveNode.SelectedImageIndex = 4
+                            DriveNode.ImageIndex = 4
                         Else
-                            i.SelectedImageIndex = 3
-                            i.ImageIndex = 3
+                            DriveNode.SelectedImageIndex = 3
+                            DriveNode.ImageIndex = 3
 
                         End If
-                        i.Tag = CType(Info, DriveInfo).Name
+                        DriveNode.Tag = CType(Info, DriveInfo).Name
 
-                        Root.Nodes.Add(i)
-                        sr = New StreamReader(d)
+                        Root.Nodes.Add(DriveNode)
+                        sr = New StreamReader(ListFile)
                         While sr.Peek > 0
-                            kz = sr.ReadLine
-                            If Not String.IsNullOrEmpty(kz) Then ' Adds all the list files not including blaank ones 
+                            ListLine = sr.ReadLine
+                            If Not String.IsNullOrEmpty(ListLine) Then ' Adds all the list files not including blaank ones 
 
-                                If Not i.Nodes.ContainsKey(CType(Info, DriveInfo).Name & kz) Then ' Check for duplicate files
-                                    If File.Exists(CType(Info, DriveInfo).Name & kz) Then ' check if the file exist
-                                        Dim t As New TreeNode(Path.GetFileName(kz))
-                                        t.Tag = CType(Info, DriveInfo).Name & kz
-                                        t.Name = CType(Info, DriveInfo).Name & kz
-                                        If kz.Substring(kz.Length - 4).ToLower = ".exe" Then
+                                If Not DriveNode.Nodes.ContainsKey(CType(Info, DriveInfo).Name & ListLine) Then ' Check for duplicate files
+                                    If File.Exists(CType(Info, DriveInfo).Name & ListLine) Then ' check if the file exist
+                                        Dim t As New TreeNode(Path.GetFileName(ListLine))
+                                        t.Tag = CType(Info, DriveInfo).Name & ListLine
+                                        t.Name = CType(Info, DriveInfo).Name & ListLine
+                                        If ListLine.Substring(ListLine.Length - 4).ToLower = ".exe" Then
                                             ' Selects  different img depending on the type of file exe or not 
                                             t.SelectedImageIndex = 7
                                             t.ImageIndex = 7
@@ -413,18 +413,18 @@ Public Class Form1
                                             t.ImageIndex = 6
                                         End If
 
-                                        i.Nodes.Add(t)
-                                    ElseIf Directory.Exists(CType(Info, DriveInfo).Name & kz) Then 'Check if it is a directory
-                                        Dim tn As New TreeNode(Path.GetFileName(kz))
-                                        tn.Tag = CType(Info, DriveInfo).Name & kz
-                                        tn.Name = CType(Info, DriveInfo).Name & kz
+                                        DriveNode.Nodes.Add(t)
+                                    ElseIf Directory.Exists(CType(Info, DriveInfo).Name & ListLine) Then 'Check if it is a directory
+                                        Dim tn As New TreeNode(Path.GetFileName(ListLine))
+                                        tn.Tag = CType(Info, DriveInfo).Name & ListLine
+                                        tn.Name = CType(Info, DriveInfo).Name & ListLine
                                         tn.SelectedImageIndex = 1
                                         tn.ImageIndex = 1
-                                        i.Nodes.Add(tn)
+                                        DriveNode.Nodes.Add(tn)
                                     End If
                                     ' AddString collects the non-blank lines in file order; it is
                                     ' written back below only when a blank line was seen.
-                                    AddString = AddString & kz & vbNewLine
+                                    AddString = AddString & ListLine & vbNewLine
                                 End If
 
                             Else
@@ -445,9 +445,9 @@ Public Class Form1
 
                     ' Rewriting with AddString drops the blank lines and keeps the remaining
                     ' order.
-                    If SaveDrive AndAlso File.Exists(d) Then ' This will remove any blank lines in the unbs file
+                    If SaveDrive AndAlso File.Exists(ListFile) Then ' This will remove any blank lines in the USBdrive file
                         Try
-                            sw = New StreamWriter(d, False)
+                            sw = New StreamWriter(ListFile, False)
                             sw.Write(AddString)
 
                         Catch ex As Exception
@@ -472,17 +472,17 @@ Public Class Form1
     End Sub
 
 
-    Private Delegate Sub DeleteDriveDelegate()
-    Private Sub DeleteDrivesOnThisThread()
-        DeleteDrive()
+    Private Delegate Sub RefreshDrivesDelegate()
+    Private Sub RefreshDrivesOnThisThread()
+        RefreshDrives()
     End Sub
     ''' <summary>
     ''' Clears every drive node and re-adds all current drives. This serves as the refresh after any
     ''' list change, and is marshalled because disk events call it off the UI thread.
     ''' </summary>
-    Private Sub DeleteDrive()
+    Private Sub RefreshDrives()
         If Me.InvokeRequired Then
-            Me.BeginInvoke(New DeleteDriveDelegate(AddressOf DeleteDrivesOnThisThread))
+            Me.BeginInvoke(New RefreshDrivesDelegate(AddressOf RefreshDrivesOnThisThread))
         Else
             Root.Nodes.Clear()
             Dim inf As DriveInfo
@@ -494,10 +494,9 @@ Public Class Form1
     End Sub
 
     ''' <summary>
-    ''' Despite its name this handles pTime.MouseUp. It ends the drag and saves the position on
-    ''' every drop, not only on close.
+    ''' Ends the drag and saves the position on every drop, not only on close.
     ''' </summary>
-    Private Sub tvDrives_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pTime.MouseUp
+    Private Sub pTime_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles pTime.MouseUp
         moving = False
         My.Settings.Item("PlaceX") = Me.Left
         My.Settings.Item("PlaceY") = Me.Top
@@ -518,7 +517,7 @@ Public Class Form1
     ''' nothing. A right click on the root opens the folder picker; any other node gets the edit
     ''' menu.
     ''' </summary>
-    Private Sub tvDrives_MouseUp1(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles tvDrives.MouseUp
+    Private Sub tvDrives_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles tvDrives.MouseUp
         If Nodeclick Then
             Nodeclick = False
             If e.Button = MouseButtons.Right Then
@@ -607,7 +606,7 @@ Public Class Form1
                         End If
                     Next
                     sw.Close()
-                    DeleteDrive()
+                    RefreshDrives()
                     Root.Expand()
                 End If
             Catch ex4 As Exception
@@ -648,7 +647,7 @@ Public Class Form1
 
             End Try
 
-            DeleteDrive()
+            RefreshDrives()
             Exit Sub
         End If
 
@@ -670,7 +669,7 @@ Public Class Form1
             Dim Contents As String
             Contents = sr.ReadToEnd
             Dim b() As String
-            ' Stores the contents of the unbusdrive file in an array based on each line
+            ' Stores the contents of the USBdrive file in an array based on each line
             b = Contents.Split(vbLf)
             sr.Close()
             ' The file is truncated and rewritten with every non-blank line except the deleted
@@ -722,7 +721,7 @@ Public Class Form1
         Dim MyDocs As String
         Dim filename1 As String
         Dim strPath As String
-        Dim UnixPath As String ' used as on the cmnFile.filename (path+filename) but using only / as separator
+        Dim RelativePath As String ' the picked path relative to the drive root
 
         MyDocs = My.Computer.FileSystem.SpecialDirectories.MyDocuments
         If FilePath.ToLower = MyDocs.Substring(0, 3).ToLower Then 'This incase it is selected the root node (but it does not work properly in windows)
@@ -759,7 +758,7 @@ Public Class Form1
         filename1 = Path.GetFileName(strPath) 'Gets the filename from the strpath
         ' Stores the path past the drive root, e.g. "E:\Tools\a.exe" becomes "Tools\a.exe",
         ' the same relative form AddDrive reads.
-        UnixPath = strPath.Substring(FilePath.Length) 'the path without the drive info
+        RelativePath = strPath.Substring(FilePath.Length) 'the path without the drive info
         Dim usbFileName As String
         Dim sr As StreamReader
         Dim sw As StreamWriter
@@ -771,17 +770,17 @@ Public Class Form1
                 Exit Sub
             End If
 
-            'Changes the BUNS file into an array where each line is an element
+            'Changes the USBdrive file into an array where each line is an element
             Dim Contents As String
             Contents = sr.ReadToEnd
             Dim b() As String
-            ' Stores the contents of the unbusdrive file in an array based on each line
+            ' Stores the contents of the USBdrive file in an array based on each line
             b = Contents.Split(vbLf)
             sr.Close()
             For t As Integer = 0 To b.GetUpperBound(0)
                 b(t) = b(t).Trim
                 If Not String.IsNullOrEmpty(b(t)) Then
-                    If b(t).ToLower = UnixPath.ToLower Then ' This file is already in the Buns file
+                    If b(t).ToLower = RelativePath.ToLower Then ' This file is already in the USBdrive file
                         notvalid = True
                         Exit For
                     End If
@@ -836,7 +835,7 @@ Public Class Form1
     ''' </summary>
     Private Sub AddDrive()
         'Add a drive and looks for USBdrive file if it does not exist it creates it in application.appdatapath
-        Dim usbFileName As String
+        Dim NodeDrive As String
         Dim DriveLetter As String
         Dim Filepath As String
         Filepath = FileAccessClass.FileString(FileAccessClass.FileJob.Directory, "Select the folder", "")
@@ -852,10 +851,10 @@ Public Class Form1
 
             'Use the dir info for the current path given
             For Each node As TreeNode In Root.Nodes 'Loop through the nodes checking to see if there is a match for the current drive
-                usbFileName = node.Tag.ToString
+                NodeDrive = node.Tag.ToString
 
                 ' IndexOf = 0 means an existing node's Tag starts with the picked drive root.
-                If usbFileName.ToLower.IndexOf(DriveLetter.ToLower) = 0 Then Exit Sub
+                If NodeDrive.ToLower.IndexOf(DriveLetter.ToLower) = 0 Then Exit Sub
             Next
             Dim ThisDrive As New DriveInfo(DriveLetter)
             Try
@@ -897,7 +896,7 @@ Public Class Form1
     End Sub
 
     Private Sub cmRefresh_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles cmRefresh.Click
-        DeleteDrive() 'Delete the drive
+        RefreshDrives() 'Rebuild the list
         Root.Expand() ' Expand the node
     End Sub
 
@@ -924,7 +923,7 @@ Public Class Form1
         bH = New SolidBrush(Control.DefaultForeColor)
         TextBrush = New SolidBrush(SystemColors.ActiveCaptionText)
         fH = New Font(FontFamily.GenericSansSerif, 20, FontStyle.Bold)
-        RedrawBackgroud() ' Draws the background rounded rectanglr
+        RedrawBackground() ' Draws the background rounded rectanglr
         NewTime() ' Sets the time in the form plus the timer icon
         Timer1.Enabled = True
 
@@ -1125,7 +1124,7 @@ Public Class Form1
     ''' Both tick handlers hang off Timer1 (1000 ms). While no alarm is set, the label previews when
     ''' one would fire if set now.
     ''' </summary>
-    Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
+    Private Sub Timer1_AlarmTick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         lblCurrentTime.Text = Now.ToLongTimeString
         If Not AlarmSet Then 'When the alarm is not set show the latest time 
             Dim tempTime As Date = Now
@@ -1183,7 +1182,7 @@ Public Class Form1
     ''' Fills the 120x60 bitmap with the border colour, then clears the inside with four 10 px
     ''' corner circles and two overlapping rectangles. This leaves a rounded border about 5 px wide.
     ''' </summary>
-    Private Sub RedrawBackgroud()
+    Private Sub RedrawBackground()
         borderColour = SystemColors.ActiveCaption
         g.Clear(borderColour)
 
@@ -1271,7 +1270,7 @@ Public Class Form1
         Dim Filenames As String()
         Dim FavoriteNode As TreeNode
         Dim thefavorite As StreamReader
-        Dim spelt As String()
+        Dim FavoriteLines As String()
         Filenames = Directory.GetFiles(FavoriteFolder)
         FavoriteNode = New TreeNode("Search Google")
         FavoriteNode.Tag = "####"
@@ -1286,12 +1285,12 @@ Public Class Form1
 
         FavoriteRoot.ImageIndex = 0
         tvFavorites.Nodes.Add(FavoriteRoot)
-        ADDDirectories(FavoriteFolder, FavoriteRoot)
+        AddDirectories(FavoriteFolder, FavoriteRoot)
         For Each d As String In Filenames
             thefavorite = New StreamReader(d)
-            spelt = ((thefavorite.ReadToEnd).Split(vbNewLine))
+            FavoriteLines = thefavorite.ReadToEnd.Split(vbNewLine)
             thefavorite.Close()
-            FavoriteNode = FavoritesNode(d, spelt)
+            FavoriteNode = FavoritesNode(d, FavoriteLines)
             If Not FavoriteNode Is Nothing Then
                 FavoriteRoot.Nodes.Add(FavoriteNode)
             End If
@@ -1302,25 +1301,25 @@ Public Class Form1
     ''' <summary>
     ''' Reads only one folder level below Favorites; a folder with no usable links is not added.
     ''' </summary>
-    Private Sub ADDDirectories(ByVal FavoritesFolder As String, ByVal RootNode As TreeNode)
+    Private Sub AddDirectories(ByVal FavoritesFolder As String, ByVal RootNode As TreeNode)
         Dim FavoriteNode As TreeNode
         Dim FavoriteChildNode As TreeNode
         Dim FavoriteFiles As String()
         Dim FolderList As String()
-        Dim tempFiles As String()
+        Dim FavoriteLines As String()
         Dim d As IO.StreamReader
         FolderList = Directory.GetDirectories(FavoritesFolder)
-        For Each ij As String In FolderList
-            FavoriteChildNode = New TreeNode(Path.GetFileName(ij))
+        For Each Folder As String In FolderList
+            FavoriteChildNode = New TreeNode(Path.GetFileName(Folder))
             Me.Tag = ""
             FavoriteChildNode.ImageIndex = 1
             FavoriteChildNode.SelectedImageIndex = 1
-            FavoriteFiles = Directory.GetFiles(ij)
-            For Each junk As String In FavoriteFiles
-                d = New StreamReader(junk)
-                tempFiles = ((d.ReadToEnd).Split(vbNewLine))
+            FavoriteFiles = Directory.GetFiles(Folder)
+            For Each FavoriteFile As String In FavoriteFiles
+                d = New StreamReader(FavoriteFile)
+                FavoriteLines = d.ReadToEnd.Split(vbNewLine)
                 d.Close()
-                FavoriteNode = FavoritesNode(junk, tempFiles)
+                FavoriteNode = FavoritesNode(FavoriteFile, FavoriteLines)
                 If Not FavoriteNode Is Nothing Then
                     FavoriteChildNode.Nodes.Add(FavoriteNode)
                 End If
@@ -1344,12 +1343,12 @@ Public Class Form1
         ShortName = Path.GetFileName(Name)
         ShortName = ShortName.Substring(0, ShortName.Length - 4)
         Dim FavoriteNode As TreeNode
-        For Each junk As String In info
-            If junk.IndexOf("BASEURL=") > -1 Then
+        For Each FavoriteLine As String In info
+            If FavoriteLine.IndexOf("BASEURL=") > -1 Then
                 FavoriteNode = New TreeNode(ShortName.Trim)
                 FavoriteNode.ImageIndex = 2
                 FavoriteNode.SelectedImageIndex = 2
-                FavoriteNode.Tag = junk.Substring(9)
+                FavoriteNode.Tag = FavoriteLine.Substring(9)
                 Return FavoriteNode
             End If
         Next
@@ -1362,8 +1361,8 @@ Public Class Form1
     ''' favourites root reloads the whole tree, and on a folder expands it.
     ''' </summary>
     Private Sub tvFavorites_MouseUp(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles tvFavorites.MouseUp
-        If FavaritesClick Then
-            FavaritesClick = False
+        If FavoritesClick Then
+            FavoritesClick = False
             If e.Button = MouseButtons.Right Then
                 If FavoriteNode.Nodes.Count = 0 Then
                     Dim InternetPAth As String
@@ -1405,7 +1404,7 @@ Public Class Form1
             If e.X < e.Node.Bounds.Right Then
                 If e.Y > e.Node.Bounds.Top Then
                     If e.Y < e.Node.Bounds.Bottom Then
-                        FavaritesClick = True
+                        FavoritesClick = True
                         FavoriteNode = e.Node
                     End If
                 End If
