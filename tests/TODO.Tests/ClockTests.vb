@@ -1,4 +1,4 @@
-''' <summary>Jobs 2, 4 and 5: the clock, expanding, and the clock's menu and tray icon.</summary>
+''' <summary>The clock, expanding, and the clock's menu and tray icon.</summary>
 Public Class ClockTests
     Private Shared Function Snapshot(ByVal image As Image) As Byte()
         Using ms As New MemoryStream

@@ -1,4 +1,4 @@
-''' <summary>Jobs 6 to 11: the Drives tab's lists, opening, adding, deleting and refreshing.</summary>
+''' <summary>The Drives tab's lists, opening, adding, deleting and refreshing.</summary>
 Public Class DrivesTests
     ''' <summary>A list for the root drive in the app data folder; its lines are relative to "/".</summary>
     Private Shared Function ListIn(ByVal file As String, ByVal ParamArray lines As String()) As String

@@ -1,4 +1,4 @@
-''' <summary>Job 13, the Favorites tab, and the opening of entries and links (jobs 7 and 13).</summary>
+''' <summary>The Favorites tab, and the opening of entries and links.</summary>
 Public Class FavoritesTests
     Private Shared ReadOnly Favorites As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.UserProfile), "Favorites")
 

@@ -1,4 +1,4 @@
-''' <summary>Jobs 14 and 15: the TODO notes and the alarm.</summary>
+''' <summary>The TODO notes and the alarm.</summary>
 Public Class NotesTests
     Private Shared Sub Write(ByVal form As TODO.Form1, ByVal button As Button, ByVal text As String)
         button.PerformClick()

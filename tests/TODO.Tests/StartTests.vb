@@ -1,4 +1,4 @@
-''' <summary>Jobs 1, 3 and 12: the start, the saved place and USB disks.</summary>
+''' <summary>The start, the saved place and USB disks.</summary>
 Public Class StartTests
     <Fact>
     Public Sub SplashShowsTitleVersionAndCopyright()
